@@ -7,7 +7,7 @@ Public Class FrmMain
     Public con As SQLiteConnection
     Public sql As String
     Public MasterKey As String = ""
-    Const hashkey As String = "owner@mail.example"
+    Friend Const hashkey As String = "owner@mail.example"
     Private Sub FrmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim nam As String
