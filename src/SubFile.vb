@@ -1,6 +1,10 @@
 Module SubFile
 
     Sub WriteLog(Log As String, Msg As String, Optional appendflg As Boolean = True)
+        ' Appends Msg to the file Log, or replaces the file when appendflg is False.
+        Using sw As New IO.StreamWriter(Log, appendflg, System.Text.Encoding.GetEncoding("shift_jis"))
+            sw.Write(Msg)
+        End Using
     End Sub
 
     'カウントダウン用
