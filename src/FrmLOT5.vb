@@ -874,8 +874,8 @@ Public Class FrmLOT5
         Dim fileName As String
         If MessageBox.Show(Me, "表示内容を退避しますか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
-                fileName = "LOT5.txt"
-                ' LOT5.txt is the file Load imports from when the table is empty, and the old copy
+                fileName = "LOT5.TXT"
+                ' LOT5.TXT is the file Load imports from when the table is empty, and the old copy
                 ' goes to .bak first. An existing .bak is deleted because File.Copy without
                 ' overwrite throws when the target exists.
                 If System.IO.File.Exists(fileName) Then

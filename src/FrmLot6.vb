@@ -870,9 +870,8 @@ Public Class FrmLot6
         Dim msg As String = "表示内容を退避しますか？"
         If MessageBox.Show(Me, msg, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
-                ' On Windows this names the same file FrmLot6_Load imports when the database is
-                ' empty.
-                Dim path As String = "LOT6.txt"
+                ' The same file FrmLot6_Load imports when the database is empty.
+                Dim path As String = "LOT6.TXT"
                 '既存ファイルをバックアップする
                 If System.IO.File.Exists(path) = True Then
                     ' File.Copy without overwrite throws if the target exists, so the old .bak is

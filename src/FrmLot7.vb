@@ -1321,9 +1321,8 @@ Public Class FrmLot7
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         If MessageBox.Show(Me, "表示内容を退避しますか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
             Try
-                ' Same file the load reads; Windows file names ignore case, so this is also
-                ' "LOT7.TXT".
-                Dim fn As String = "LOT7.txt"
+                ' Same file the load reads.
+                Dim fn As String = "LOT7.TXT"
                 If IO.File.Exists(fn) Then
                     'バックアップ
                     If IO.File.Exists(fn & ".bak") Then
