@@ -437,6 +437,7 @@ Public Class FrmBuyLot
         ElseIf ComboBox1.Text = "LOT6" Then
             'LOT6の場合　全て表示
             NUM_CNT = 6
+            MAX_NUM = MAX_LOT6
             Label66.Visible = True
             Label67.Visible = False
             TextBox66.Visible = True
