@@ -724,11 +724,11 @@ Public Class FrmBuyLot
                 ' These checks rely on the 区分 text produced by the query. Any type other than MINI
                 ' or LOT6 is scored in the last branch.
                 If (.Rows(rc).Cells("区分").Value = "MINI") Then
-                    ' For MINI: 30 means 3 main matches (４等), 40 is ４等→３等 for 4 main, 41 is 4 main
+                    ' For MINI: 30 or 31 means 3 main matches (４等), 40 is 4 main (３等), 41 is 4 main
                     ' plus bonus (２等), and 50 is all 5 main (１等).
                     If total >= 30 Then
                         Select Case total
-                            Case 30 : .Rows(rc).Cells("当否").Value = "４等"
+                            Case 30, 31 : .Rows(rc).Cells("当否").Value = "４等"
                             Case 40 : .Rows(rc).Cells("当否").Value = "３等"
                             Case 41 : .Rows(rc).Cells("当否").Value = "２等"
                             Case 50 : .Rows(rc).Cells("当否").Value = "１等"
@@ -774,13 +774,14 @@ Public Class FrmBuyLot
                         End If
                     End If
                 Else
-                    ' For LOT7 the test is > 30, so 3 main matches alone is not a prize. 31 (3
-                    ' main plus 1 bonus) is ６等, and 61 or 62 (6 main plus bonus) is ２等.
+                    ' For LOT7 the test is > 30, so 3 main matches alone is not a prize. 31 or 32 (3
+                    ' main plus bonus) is ６等, and 61 or 62 (6 main plus bonus) is ２等; below 6 main
+                    ' the bonus does not change the class.
                     If total > 30 Then
                         Select Case total
-                            Case 31 : .Rows(rc).Cells("当否").Value = "６等"
-                            Case 40 : .Rows(rc).Cells("当否").Value = "５等"
-                            Case 50 : .Rows(rc).Cells("当否").Value = "４等"
+                            Case 31, 32 : .Rows(rc).Cells("当否").Value = "６等"
+                            Case 40, 41, 42 : .Rows(rc).Cells("当否").Value = "５等"
+                            Case 50, 51, 52 : .Rows(rc).Cells("当否").Value = "４等"
                             Case 60 : .Rows(rc).Cells("当否").Value = "３等"
                             Case 61, 62 : .Rows(rc).Cells("当否").Value = "２等"
                             Case 70 : .Rows(rc).Cells("当否").Value = "１等"
