@@ -59,6 +59,7 @@ Partial Class FrmReg7
         '
         'DateTimePicker1
         '
+        Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.DateTimePicker1.Location = New System.Drawing.Point(90, 40)
         Me.DateTimePicker1.Name = "DateTimePicker1"
         Me.DateTimePicker1.Size = New System.Drawing.Size(138, 19)
@@ -87,7 +88,7 @@ Partial Class FrmReg7
         Me.Button1.Location = New System.Drawing.Point(255, 130)
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 6
+        Me.Button1.TabIndex = 20
         Me.Button1.Text = "登録"
         Me.Button1.UseVisualStyleBackColor = True
         '

@@ -26,7 +26,7 @@ Public Class FrmReg7
             Else
                 tb(i).Location = New Point(90 + (i - NUM_CNT) * 34, 100)
             End If
-            tb(i).TabIndex = 4 + i
+            tb(i).TabIndex = 10 + i
             Me.Controls.Add(tb(i))
         Next
 
