@@ -1217,7 +1217,7 @@ Public Class FrmLot7
     '   　マスと同じ数値の位置を反転表示
     '       行順次
     '=================================
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellContentDoubleClick
+    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         '
         ' 検索ポイント
         '

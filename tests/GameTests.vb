@@ -168,7 +168,7 @@ Public Class GameTests
             Sub(w)
                 Dim grid = Game.Grid(w)
                 grid.CurrentCell = grid.Rows(0).Cells(4)
-                Raise(grid, If(name = "LOT7", "CellContentDoubleClick", "CellDoubleClick"), New DataGridViewCellEventArgs(4, 0))
+                Raise(grid, "CellDoubleClick", New DataGridViewCellEventArgs(4, 0))
                 Dim nums = Enumerable.Range(4, g.Count).Select(Function(c) CInt(grid.Rows(0).Cells(c).Value)).ToList()
                 For n = 1 To g.Max
                     Assert.Equal(nums.Contains(n), g.Board(w)(n).BackColor = Color.Blue)
