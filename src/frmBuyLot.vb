@@ -531,6 +531,14 @@ Public Class FrmBuyLot
         TextBox1.Text = KID
     End Sub
 
+    ' Mono's DataGridView raises no RowHeaderMouseClick: a click on a row header comes as MouseClick.
+    Private Sub DataGridView1_MouseClick(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseClick
+        Dim hit As DataGridView.HitTestInfo = DataGridView1.HitTest(e.X, e.Y)
+        If hit.Type = DataGridViewHitTestType.RowHeader Then
+            DataGridView1_RowHeaderMouseClick(sender, New DataGridViewCellMouseEventArgs(-1, hit.RowIndex, e.X, e.Y, e))
+        End If
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click  ' 更新
         Dim KID As String = TextBox1.Text
         Dim KBN As String = "6"

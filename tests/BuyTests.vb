@@ -126,7 +126,9 @@ Public Class BuyTests
                 Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("連番").Value) = KID_FROM)
                 grid.ClearSelection()
                 row.Selected = True
-                Raise(grid, "RowHeaderMouseClick", New DataGridViewCellMouseEventArgs(-1, row.Index, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+                ' What Mono raises for a click on the row header.
+                Dim y = grid.GetRowDisplayRectangle(row.Index, False).Top + 5
+                Raise(grid, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, grid.RowHeadersWidth \ 2, y, 0))
                 loaded = buy.ComboBox1.Text & " " & buy.TextBox1.Text & " " & buy.TextBox61.Text
                 Raise(Ctl(Of Label)(f, "Lb" & CInt(buy.TextBox61.Text)), "Click")
                 Raise(Ctl(Of Label)(f, "Lb31"), "Click")
