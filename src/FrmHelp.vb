@@ -28,10 +28,10 @@ Public Class FrmHelp
             MessageBox.Show(Me, "ライセンスキーが違います", "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
-        My.Computer.Registry.SetValue(REG_KEY, "Name", nam)
-        My.Computer.Registry.SetValue(REG_KEY, "Mail", mail)
-        My.Computer.Registry.SetValue(REG_KEY, "Key", key)
-        My.Computer.Registry.SetValue(REG_KEY, "License", 1)
+        Microsoft.Win32.Registry.SetValue(REG_KEY, "Name", nam)
+        Microsoft.Win32.Registry.SetValue(REG_KEY, "Mail", mail)
+        Microsoft.Win32.Registry.SetValue(REG_KEY, "Key", key)
+        Microsoft.Win32.Registry.SetValue(REG_KEY, "License", 1)
         MessageBox.Show(Me, "ライセンスを登録しました。次回の起動から有効です。", "ライセンス登録", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Close()
     End Sub
