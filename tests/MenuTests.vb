@@ -35,7 +35,10 @@ Public Class MenuTests
         Assert.Equal(old, SubDate.ANS1)
     End Sub
 
-    ''' <summary>Each search of each window counts the trial down by one.</summary>
+    ''' <summary>
+    ''' Each search of each window counts the trial down by one and stores the count left with
+    ''' today's date, which the next start of the day goes on from.
+    ''' </summary>
     <Theory, InlineData("LOT7"), InlineData("LOT6"), InlineData("MINI")>
     Public Sub TrialCountsEverySearchDown(name As String)
         Dim g = Game.Of(name)
@@ -51,6 +54,10 @@ Public Class MenuTests
                 Next
             End Sub))
         Assert.Equal(Enumerable.Range(0, 5).Select(Function(i) counts(0) - i), counts)
+        Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Lottery")
+            Assert.Equal(counts.Last(), key.GetValue("Count"))
+            Assert.Equal(Format(Now, "yyyyMMdd"), key.GetValue("Date"))
+        End Using
     End Sub
 
     ''' <summary>
