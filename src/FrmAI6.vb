@@ -117,6 +117,8 @@ Public Class FrmAI6
     Private Sub FrmAI6_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         YosoSuji()
         Drawline()
+        ' Under Mono a maximized window gets its size after Load, so the drawing follows the picture.
+        AddHandler PictureBox1.SizeChanged, AddressOf Drawline
     End Sub
 
     Private Sub Drawline()

@@ -13,6 +13,8 @@ Public Class FrmAmd5
     Private Sub FrmAmd5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call MakeRandom()
         Call Drawline()
+        ' Under Mono a maximized window gets its size after Load, so the drawing follows the picture.
+        AddHandler PictureBox1.SizeChanged, AddressOf Drawline
 
         Dim sx, sy As Integer
         sx = 32 : sy = 40

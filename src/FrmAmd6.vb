@@ -13,6 +13,8 @@ Public Class FrmAmd6
         ' Drawline reads rn, so it must be filled first.
         MakeRandom()
         Call Drawline()
+        ' Under Mono a maximized window gets its size after Load, so the drawing follows the picture.
+        AddHandler PictureBox1.SizeChanged, AddressOf Drawline
 
         Dim x1 As Integer = 32
         Dim y1 As Integer = 40

@@ -17,6 +17,8 @@ Public Class FrmAmd7
         ' ラインの設定（ランダム生成）
         MakeRandom()
         Drawline()
+        ' Under Mono a maximized window gets its size after Load, so the drawing follows the picture.
+        AddHandler PictureBox1.SizeChanged, AddressOf Drawline
 
         'z行Labelの設定
         savx = 32        'x座標
