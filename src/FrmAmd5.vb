@@ -74,6 +74,8 @@ Public Class FrmAmd5
                 AddHandler lx(i).Click, AddressOf OnLxClick
             End With
         Next
+        ' The bottom row lies over the picture's lower end, so the picture goes behind it.
+        PictureBox1.SendToBack()
 
     End Sub
 

@@ -69,6 +69,8 @@ Public Class FrmAmd6
             lx(i).Visible = True
             AddHandler lx(i).Click, AddressOf OnLxClick
         Next
+        ' The bottom row lies over the picture's lower end, so the picture goes behind it.
+        PictureBox1.SendToBack()
     End Sub
 
     Private Sub Drawline()

@@ -80,6 +80,8 @@ Public Class FrmAmd7
             AddHandler lx(ix).Click, AddressOf OnLxClick
 
         Next
+        ' The bottom row lies over the picture's lower end, so the picture goes behind it.
+        PictureBox1.SendToBack()
 
     End Sub
 

@@ -350,7 +350,9 @@ Public Class GameTests
                         Game.Click(amd, "Button2")
                         Assert.Equal(Color.White, a.lb(3).BackColor)
                         Assert.Equal("購入番号：", Ctl(Of Label)(amd, "Label1").Text)
-                        Raise(a.lx(landed), "Click")
+                        ' Clicked where the bottom number is shown: no picture lies over it.
+                        Dim bottom As Label = a.lx(landed)
+                        Raise(amd.GetChildAtPoint(bottom.Location + New Size(10, 10)), "Click")
                         Assert.Equal(Color.Blue, a.lb(3).BackColor)
                         Assert.Equal(landed.ToString("00"), a.lz(3).Text)
                         ' The ladder is seeded by the clock's second.
