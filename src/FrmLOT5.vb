@@ -772,6 +772,8 @@ Public Class FrmLOT5
                     End If
                 Next
             Next
+            ' Mono does not repaint the grid for changed cell styles.
+            DataGridView1.Invalidate()
         End If
 
         Dim sBuf() As String

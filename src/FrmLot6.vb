@@ -975,6 +975,8 @@ Public Class FrmLot6
                     End If
                 Next
             Next
+            ' Mono does not repaint the grid for changed cell styles.
+            DataGridView1.Invalidate()
         End If
         ' パターンの設定
         Dim t(MAX_NUM) As String

@@ -1286,6 +1286,8 @@ Public Class FrmLot7
                     End If
                 Next
             Next
+            ' Mono does not repaint the grid for changed cell styles.
+            DataGridView1.Invalidate()
         End If
 
         '
