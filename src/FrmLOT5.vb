@@ -54,6 +54,8 @@ Public Class FrmLOT5
             Dim da As New SQLiteDataAdapter(sql, con)
             da.Fill(ds, "LOT5")
             DataGridView1.DataSource = ds.Tables("LOT5")
+            ' Mono does not redo the AllCells column sizing for a new binding.
+            DataGridView1.AutoResizeColumns()
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
         Finally

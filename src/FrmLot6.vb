@@ -67,6 +67,8 @@ Public Class FrmLot6
             da.Fill(ds, "LOT6")
             ' DataGridViewにデータソースとしてデータセットのテーブルを設定する
             DataGridView1.DataSource = ds.Tables("LOT6")
+            ' Mono does not redo the AllCells column sizing for a new binding.
+            DataGridView1.AutoResizeColumns()
         Catch ex As Exception
         Finally
             SubSQLite.CloseDatabase(con)

@@ -74,6 +74,8 @@ Public Class FrmLot7
             Dim da As New System.Data.SQLite.SQLiteDataAdapter(sql, con)
             da.Fill(ds, "LOT7")
             DataGridView1.DataSource = ds.Tables("LOT7")
+            ' Mono does not redo the AllCells column sizing for a new binding.
+            DataGridView1.AutoResizeColumns()
 
         Catch ex As Exception
         Finally

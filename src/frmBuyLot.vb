@@ -809,6 +809,8 @@ Public Class FrmBuyLot
                     End If
                 End If
             Next
+            ' Mono does not redo the AllCells column sizing for a new binding or new 当否 texts.
+            .AutoResizeColumns()
         End With
     End Sub
 
