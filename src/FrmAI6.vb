@@ -63,8 +63,9 @@ Public Class FrmAI6
             ' match this position stays 0.
             Do While mk > 0 And Not bFlag
                 For k As Integer = 0 To N
-                    ' k > 0 keeps L - 1 a valid row for the follow-up draw.
-                    If k > 0 AndAlso k <> j Then '現在日以外
+                    ' Only windows older than row j count; k > j also keeps L - 1 a valid row
+                    ' for the follow-up draw.
+                    If k > j Then '現在日以外
                         ' The signs contain no Like wildcards, so this compares the prefixes for
                         ' plain equality.
                         If Strings.Left(s, mk) Like Strings.Left(hs(k), mk) Then '変化検索

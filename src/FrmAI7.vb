@@ -62,7 +62,7 @@ Public Class FrmAI7
             Dim bFlag As Boolean = False
             Do While mk > 0 And Not bFlag
                 For k As Integer = 0 To N
-                    If k > 0 AndAlso k <> j Then '現在日以外
+                    If k > j Then '現在日以外
                         If Strings.Left(s, mk) Like Strings.Left(hs(k), mk) Then '変化検索
                             L = k
                             bFlag = True

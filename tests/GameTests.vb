@@ -330,6 +330,21 @@ Public Class GameTests
                             Assert.All(picked, Sub(n) Assert.InRange(n, 1, g.Max))
                             Assert.NotSame(image, picture.Image)
                         Next
+                        ' Key 5 predicts from draws older than the fifth newest, so rewriting the
+                        ' newer ones (1 to 4 as copies of 5 to 8, which repeat its pattern) changes nothing.
+                        Ctl(Of TextBox)(ai, "TextBox1").Text = "3"
+                        Ctl(Of TextBox)(ai, "TextBox2").Text = "5"
+                        Game.Click(ai, "Button1")
+                        Dim older = Ctl(Of Label)(ai, "Label1").Text
+                        Dim grid = Game.Grid(w)
+                        For c = 4 To 3 + g.Count
+                            grid.Rows(0).Cells(c).Value = (c - 3).ToString("00")
+                            For r = 1 To 4
+                                grid.Rows(r).Cells(c).Value = grid.Rows(r + 4).Cells(c).Value
+                            Next
+                        Next
+                        Game.Click(ai, "Button1")
+                        Assert.Equal(older, Ctl(Of Label)(ai, "Label1").Text)
                     End Sub)
             End Sub))
     End Sub
