@@ -699,12 +699,11 @@ Public Class FrmLOT5
                 sucnt(i) = 0
             Next
             Dim ib As Integer
-            ' Reads the ten best matches from the end, so at least ten draws must share a number
-            ' with the search. Mid(…,1,6) is the count. Mid(…,7,35) starts with the five numbers.
-            ' The text from position 42 on is shown after them.
-            For i = buf.Count - 1 To buf.Count - 10 Step -1
+            ' Reads up to ten best matches from the end. Mid(…,1,6) is the count. From position 7
+            ' to the "]" come the five numbers and [六曜]; the text after it is shown after them.
+            For i = buf.Count - 1 To Math.Max(buf.Count - 10, 0) Step -1
                 ib = Mid(buf(i), 1, 6)
-                Dim m As String = Mid(buf(i), 7, 35)
+                Dim m As String = Mid(buf(i), 7, InStr(buf(i), "]") - 6)
                 Dim a() As String = Split(m, "(")
                 ' Numbers from draws matching fewer than five are tallied into sucnt, indexed by
                 ' the number itself.
@@ -714,7 +713,7 @@ Public Class FrmLOT5
                         sucnt(k) += 1
                     Next
                 End If
-                Dim w As String = Mid(buf(i), 42)
+                Dim w As String = Mid(buf(i), InStr(buf(i), "]") + 1)
                 msn = msn & ib.ToString("00") & "個一致⇒" & m & " " & w & vbCrLf
             Next
             MsgBox(msn)

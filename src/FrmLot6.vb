@@ -818,8 +818,8 @@ Public Class FrmLot6
             Next
             If saveCnt > 0 Then
                 ' The entry is a 6-digit match count, then six " (nn)" groups (30 characters), "
-                ' [", 六曜, "]", the date, a space and the draw. The Mid calls below depend on these
-                ' fixed widths. After sorting, the highest counts come last.
+                ' [", 六曜, "]", the date, a space and the draw. The Mid calls below cut it at the
+                ' "]". After sorting, the highest counts come last.
                 tmpList(cnt) = (saveCnt.ToString("000000") & numx & " [" & num6 & "]") & dbl & " " & kai
                 cnt += 1
             End If
@@ -837,12 +837,13 @@ Public Class FrmLot6
         For i As Integer = 1 To MAX_NUM
             pCnt(i) = 0
         Next
-        ' Reads the ten highest-count entries from the end of the sorted list.
-        For i As Integer = cnt - 1 To cnt - 10 Step -1
+        ' Reads up to ten highest-count entries from the end of the sorted list.
+        For i As Integer = cnt - 1 To Math.Max(cnt - 10, 0) Step -1
             Dim z As Integer = Mid(tmpList(i), 1, 6)
-            ' Characters 7 to 41 cover the 30-character number block and the next five characters.
-            ' Splitting on "(" leaves v(1) to v(6), each starting with a two-digit number.
-            Dim w As String = Mid(tmpList(i), 7, 35)
+            ' Characters 7 to the "]" cover the 30-character number block and [六曜], which is
+            ' "[-]" for a draw without a ROKU row. Splitting on "(" leaves v(1) to v(6), each
+            ' starting with a two-digit number.
+            Dim w As String = Mid(tmpList(i), 7, InStr(tmpList(i), "]") - 6)
             Dim v As String() = Split(w, "(")
             '
             If z < 6 Then
@@ -851,7 +852,7 @@ Public Class FrmLot6
                     pCnt(bNo) += 1
                 Next
             End If
-            Dim q As String = Mid(tmpList(i), 42)
+            Dim q As String = Mid(tmpList(i), InStr(tmpList(i), "]") + 1)
             outStr1 &= z.ToString("00") & "個一致⇒" & w & " " & q & vbCrLf
         Next
         MsgBox(outStr1)

@@ -1049,7 +1049,8 @@ Public Class FrmLot7
                 Dim wknum As String = DataGridView1.Rows(rowno).Cells(0).Value       ' 番号
                 Dim wkymd As String = DataGridView1.Rows(rowno).Cells(1).Value       ' 抽選日
 
-                Dim strNext As String = DataGridView1.Rows(rowno).Cells(3).Value     ' 六曜
+                ' A draw without a ROKU row has no 六曜, which reads as "".
+                Dim strNext As String = DataGridView1.Rows(rowno).Cells(3).Value.ToString     ' 六曜
 
                 Dim strPrevious As String = ""
                 Dim sum As Integer = 0
@@ -1091,12 +1092,12 @@ Public Class FrmLot7
                 cntAry(i) = 0
             Next
 
-            ' Reads the last ten entries, which have the highest match counts.
-            For AryNo As Integer = AryCnt - 1 To AryCnt - 10 Step -1
+            ' Reads up to the last ten entries, which have the highest match counts.
+            For AryNo As Integer = AryCnt - 1 To Math.Max(AryCnt - 10, 0) Step -1
                 Dim cntNum As Integer = Mid(Ary(AryNo), 1, 6)
-                ' Mid(…, 7, 40) and Mid(…, 48) cut the numbers and the rest out of the layout
-                ' built at 1343. Changing that line shifts these offsets.
-                Dim strNext As String = Mid(Ary(AryNo), 7, 40)
+                ' The numbers and [六曜] run from character 7 to the "]", and the date follows
+                ' after "] ", so an empty 六曜 does not shift them.
+                Dim strNext As String = Mid(Ary(AryNo), 7, InStr(Ary(AryNo), "]") - 6)
                 ' Splitting on "(" gives a leading blank at index 0 and "nn) " at 1 to 7, so
                 ' Left(…, 2) is the number.
                 Dim ArySuji As String() = Split(strNext, "(")
@@ -1108,7 +1109,7 @@ Public Class FrmLot7
                     Next
                 End If
 
-                Dim strPrevious As String = Mid(Ary(AryNo), 48)
+                Dim strPrevious As String = Mid(Ary(AryNo), InStr(Ary(AryNo), "]") + 2)
                 buffer &= cntNum.ToString("00") & "個一致⇒" & strNext & " " & strPrevious & vbNewLine
             Next
             MsgBox(buffer)

@@ -134,16 +134,37 @@ Public Class GameTests
             End Sub))
     End Sub
 
-    ''' <summary>検索 with the newest draw's numbers: that draw is the best match.</summary>
+    ''' <summary>
+    ''' 検索 with the newest draw's numbers: that draw is the best match. In a table of five draws,
+    ''' the newest dated past the calendar (no 六曜), it lists those that share a number.
+    ''' </summary>
     <Theory, InlineData("LOT7"), InlineData("LOT6"), InlineData("MINI")>
     Public Sub AnalysisListsTheBestMatchingDraws(name As String)
         Dim g = Game.Of(name)
-        Dim newest As String = Nothing
+        g.Imported()
+        Dim lines = Analysis(g, 11)
+        ' The second list counts each number among the listed draws that are not full matches.
+        Dim tally = lines.Skip(1).Where(Function(l) CInt(l.Substring(0, 2)) < g.Count).
+            SelectMany(Function(l) Regex.Matches(l.Substring(0, 6 + 5 * g.Count + 4), "\((\d\d)\)").Cast(Of Match).Select(Function(m) m.Groups(1).Value)).
+            GroupBy(Function(n) n).OrderBy(Function(n) n.Key).Select(Function(n) n.Count().ToString("00") & " -> (" & n.Key & ")")
+        Assert.Equal(tally, Messages(1).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries))
+
+        Query("DELETE FROM " & g.Table & " WHERE NUM < (SELECT MAX(NUM) - 3 FROM " & g.Table & ")")
+        Dim cols = Enumerable.Range(1, g.Count).Select(Function(i) "NO" & i).Concat(Enumerable.Range(1, g.Bonus).Select(Function(i) "BO" & i)).ToList()
+        Query("INSERT INTO " & g.Table & " (NUM, YMD, " & String.Join(", ", cols) & ") SELECT MAX(NUM) + 1, '2031-01-07'" &
+              String.Concat(cols.Select(Function(c) ", ?")) & " FROM " & g.Table, Enumerable.Range(1, cols.Count).Cast(Of Object).ToArray())
+        Analysis(g, 1 + g.Draws().Where(Function(d) d.Any(Function(n) n <= g.Count)).Count())
+        g.Fresh()
+    End Sub
+
+    ''' <summary>検索 with the newest draw's numbers; returns the lines of the first list.</summary>
+    Private Function Analysis(g As Game, count As Integer) As String()
+        Dim shown As String = Nothing
         Messages.Clear()
         Run(Sub() g.Open(
             Sub(w)
                 Dim r = Game.Grid(w).Rows(0)
-                newest = CStr(r.Cells(0).Value)
+                shown = r.Cells(1).Value & " " & r.Cells(0).Value
                 For i = 0 To g.Count - 1
                     Raise(g.Board(w)(CInt(r.Cells(4 + i).Value)), "Click")
                 Next
@@ -151,15 +172,12 @@ Public Class GameTests
             End Sub))
         Assert.Equal(2, Messages.Count)
         Dim lines = Messages(0).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal(11, lines.Length)
+        Assert.Equal(count, lines.Length)
         Assert.StartsWith(g.Count.ToString("00") & "個一致⇒", lines(1))
-        Assert.Contains(newest, lines(1))
-        ' The second list counts each number among the listed draws that are not full matches.
-        Dim tally = lines.Skip(1).Where(Function(l) CInt(l.Substring(0, 2)) < g.Count).
-            SelectMany(Function(l) Regex.Matches(l.Substring(0, 6 + 5 * g.Count + 4), "\((\d\d)\)").Cast(Of Match).Select(Function(m) m.Groups(1).Value)).
-            GroupBy(Function(n) n).OrderBy(Function(n) n.Key).Select(Function(n) n.Count().ToString("00") & " -> (" & n.Key & ")")
-        Assert.Equal(tally, Messages(1).Split({vbNewLine}, StringSplitOptions.RemoveEmptyEntries))
-    End Sub
+        ' The line ends with the whole date and the draw.
+        Assert.EndsWith("] " & shown, lines(1))
+        Return lines
+    End Function
 
     <Theory, InlineData("LOT7"), InlineData("LOT6"), InlineData("MINI")>
     Public Sub GridDoubleClickPutsTheDrawOnTheBoardAndMarksEqualCells(name As String)
