@@ -760,7 +760,7 @@ Public Class FrmLOT5
 
         ' Columns 3 to 8 are 六曜 and the five main numbers. Every cell there equal to the clicked
         ' text turns navy and all others go back to white, so the previous highlight clears.
-        If recordCount > 0 And inindexRow >= 0 And inindexCol >= 3 And inindexCol <= 8 Then
+        If recordCount >= 0 And inindexRow >= 0 And inindexCol >= 3 And inindexCol <= 8 Then
             Dim NumSelected As String = DataGridView1.Rows(inindexRow).Cells(inindexCol).Value
             For i = 0 To recordCount
                 For j = 3 To 8

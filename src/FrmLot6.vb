@@ -962,10 +962,10 @@ Public Class FrmLot6
         colX = DataGridView1.CurrentCell.ColumnIndex   '列のインデックスを取得
         rowY = DataGridView1.CurrentCell.RowIndex   '行のインデックスを取得
         CheckN = DataGridView1.Rows.Count - 1
-        ' Highlighting needs at least two grid rows and a click in columns 3 to 9 (六曜 and the six
+        ' Highlighting needs a grid row and a click in columns 3 to 9 (六曜 and the six
         ' 本数字). Every cell in those columns whose text equals the clicked cell turns navy, and all
         ' other cells are reset, which clears any earlier highlight.
-        If CheckN > 0 And rowY >= 0 And colX >= 3 And colX <= 9 Then
+        If CheckN >= 0 And rowY >= 0 And colX >= 3 And colX <= 9 Then
             Dim CheckNo As String = DataGridView1.Rows(rowY).Cells(colX).Value
             For i As Integer = 0 To CheckN
                 For j As Integer = 3 To 9

@@ -1259,13 +1259,13 @@ Public Class FrmLot7
         ' 
         Dim cc As Integer = DataGridView1.CurrentCell.ColumnIndex
         Dim cr As Integer = DataGridView1.CurrentCell.RowIndex
-        ' rc is the last row index, so the highlight below needs at least two rows.
+        ' rc is the last row index.
         Dim rc As Integer = DataGridView1.Rows.Count - 1
 
         '
         ' 指定セルと同じ値のセルを全て検索し Navy とする
         '
-        If rc > 0 And cr >= 0 And cc >= 3 And cc <= 10 Then
+        If rc >= 0 And cr >= 0 And cc >= 3 And cc <= 10 Then
             ' 
             ' 比較値
             ' 
