@@ -81,9 +81,8 @@ Public Class FrmAmd5
 
     Public Sub MakeRandom()
         Dim cnt As Integer
-        ' The seed comes from the clock to the second, so two shuffles within one second draw the
-        ' same ladder. Next(1, 32) yields 1 to 31.
-        Dim rsd As New Random(CInt(Format(Now, "hhmmss")))
+        ' Next(1, 32) yields 1 to 31.
+        Dim rsd As New Random()
         rsd.Next(1, 32)
 
         For cnt = 1 To 120

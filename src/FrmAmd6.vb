@@ -185,9 +185,7 @@ Public Class FrmAmd6
         Label2.Text = wk
     End Sub
     Public Sub MakeRandom()
-        ' The seed comes from the clock time, so two shuffles within the same second give the same
-        ' ladder.
-        Dim r As New Random(CInt(Format(Now, "hhmmss")))
+        Dim r As New Random()
         Dim n As Integer = r.Next(1, 44)
 
         For j As Integer = 1 To 120

@@ -140,9 +140,7 @@ Public Class FrmAmd7
     Public Sub MakeRandom()
 
         Dim ix, iy As Integer
-        ' The seed is the clock time, e.g. 09:05:07 gives 90507, so two shuffles within the same
-        ' second draw the same rungs.
-        Dim rnd As New Random(CInt(Format(Now, "hhmmss")))
+        Dim rnd As New Random()
         Dim fx As Integer = rnd.Next(1, 38)
 
         'rn(120 * 2)　設定

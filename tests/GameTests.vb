@@ -388,8 +388,6 @@ Public Class GameTests
                         Raise(amd.GetChildAtPoint(bottom.Location + New Size(10, 10)), "Click")
                         Assert.Equal(Color.Blue, a.lb(3).BackColor)
                         Assert.Equal(landed.ToString("00"), a.lz(3).Text)
-                        ' The ladder is seeded by the clock's second.
-                        Threading.Thread.Sleep(1100)
                         Dim before = CType(a.rn, Integer(,)).Clone()
                         Game.Click(amd, "Button1")
                         Assert.NotEqual(before, a.rn)
