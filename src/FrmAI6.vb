@@ -225,6 +225,11 @@ Public Class FrmAI6
         g.RotateTransform(90)
         g.DrawString(Label, fnt, Brushes.Red, 0, 0)
         g.Dispose()
+        For Each p As Pen In {p1, p2, p3, p4, p5, p6, p7}
+            p.Dispose()
+        Next
+        fnt.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bmp
     End Sub
 

@@ -162,6 +162,11 @@ Public Class FrmAI7
         g.RotateTransform(90)
         g.DrawString(Label, fnt, Brushes.Red, 0, 0)
         g.Dispose()
+        For Each pen As Pen In p
+            pen.Dispose()
+        Next
+        fnt.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = bmp
     End Sub
 

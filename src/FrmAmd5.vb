@@ -128,7 +128,13 @@ Public Class FrmAmd5
             Next
         Next
 
+        iGraphics.Dispose()
+        For Each p As Pen In {myPen1, myPen2, myPen3, myPen4, myPen5, myPen6, myPen7}
+            p.Dispose()
+        Next
+        myFont.Dispose()
         '４：かき終わったオブジェクトをピクチャボックスに反映させる。
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = iScreenBitmap 'PictureBox1にiScreenBitmapを適用
 
     End Sub

@@ -116,7 +116,13 @@ Public Class FrmAmd6
                 End If
             Next
         Next
+        g.Dispose()
+        For Each p As Pen In {p1, p2, p3, p4, p5, p6, p7}
+            p.Dispose()
+        Next
+        font.Dispose()
         'PictureBox1に表示する
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = canvas
     End Sub
 

@@ -134,6 +134,12 @@ Public Class FrmAmd7
 
         Next
 
+        myGraphics.Dispose()
+        For Each p As Pen In {myPen1, myPen2, myPen3, myPen4, myPen5, myPen6, myPen7}
+            p.Dispose()
+        Next
+        myFont.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = myBmp
     End Sub
 
