@@ -572,7 +572,8 @@ Public Class FrmBuyLot
 
         Dim cmd As New SQLiteCommand
 
-        con = CreateDatabase("Lottery.db")
+        ' Its own connection: ShowBuyLOT below opens and closes the field con.
+        Dim con As SQLiteConnection = CreateDatabase("Lottery.db")
         cmd = con.CreateCommand
         Try
             OpenDatabase(con)
@@ -648,7 +649,8 @@ Public Class FrmBuyLot
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click  ' 削除
         Dim KID As String = TextBox1.Text
         Dim cmd As New SQLiteCommand
-        con = CreateDatabase("Lottery.db")
+        ' Its own connection: ShowBuyLOT below opens and closes the field con.
+        Dim con As SQLiteConnection = CreateDatabase("Lottery.db")
         cmd = con.CreateCommand
         Try
             OpenDatabase(con)
