@@ -219,11 +219,11 @@ Public Class FrmAI6
         y = dgv.Rows(0).Cells(9).Value
         g.FillEllipse(getBrushes(y), Points(65).X - 5, Points(65).Y - 5, 10, 10)
 
-        Dim Label = dgv.Rows(0).Cells(1).Value
-        ' Writes the newest row's second cell sideways below its column.
+        Dim ymd = dgv.Rows(0).Cells(1).Value
+        ' Writes the newest draw's date sideways below its column.
         g.TranslateTransform(dx * 65 + 5, zero + 5)
         g.RotateTransform(90)
-        g.DrawString(Label, fnt, Brushes.Red, 0, 0)
+        g.DrawString(ymd, fnt, Brushes.Red, 0, 0)
         g.Dispose()
         For Each p As Pen In {p1, p2, p3, p4, p5, p6, p7}
             p.Dispose()

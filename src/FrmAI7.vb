@@ -157,10 +157,10 @@ Public Class FrmAI7
             g.FillEllipse(b(y Mod 7), Points(65).X - 5, Points(65).Y - 5, 10, 10)
         Next
 
-        Dim Label = dgv.Rows(0).Cells(1).Value
+        Dim ymd = dgv.Rows(0).Cells(1).Value
         g.TranslateTransform(dx * 65 + 5, zero + 5)
         g.RotateTransform(90)
-        g.DrawString(Label, fnt, Brushes.Red, 0, 0)
+        g.DrawString(ymd, fnt, Brushes.Red, 0, 0)
         g.Dispose()
         For Each pen As Pen In p
             pen.Dispose()

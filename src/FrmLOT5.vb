@@ -221,7 +221,7 @@ Public Class FrmLOT5
 
         Dim iCnt = 0
         Dim sBuf() As String
-        Dim infults As String
+        Dim pattern As String
         For i = 1 To MAX_NUM
             If lb(i).BackColor <> Color.White Then
                 iCnt += 1
@@ -277,11 +277,11 @@ Public Class FrmLOT5
                 sBuf(i) = ""
             End If
         Next
-        infults = ""
+        pattern = ""
         For i = 1 To MAX_NUM
-            infults &= sBuf(i)
+            pattern &= sBuf(i)
         Next
-        Label4.Text = Trim(infults)
+        Label4.Text = Trim(pattern)
 
     End Sub
 
@@ -423,7 +423,7 @@ Public Class FrmLOT5
                 Dim dr As SQLiteDataReader
                 Dim msno1 As Integer, msno2 As String
                 Dim sMsg As String
-                Dim fuzai As New List(Of String)
+                Dim sujiList As New List(Of String)
                 For x = iFno To iTno
                     For y = 1 To MAX_NUM
                         'データ件数
@@ -460,13 +460,13 @@ Public Class FrmLOT5
                                 ' nothing chosen, each pair is queried as (x,y) and as (y,x). Both
                                 ' give the same key, and Distinct removes the duplicate.
                                 msno2 = msno1.ToString("000000") & Replace(suji, "%", "")
-                                fuzai.Add(msno2)
+                                sujiList.Add(msno2)
                             End If
                             dr.Close()
                         End If
                     Next
                 Next
-                Dim ary() As String = fuzai.Distinct().ToList().ToArray()
+                Dim ary() As String = sujiList.Distinct().ToList().ToArray()
                 Array.Sort(ary)
 
                 sMsg = "☆" & ComboBox1.SelectedItem.ToString & "☆"
@@ -555,7 +555,7 @@ Public Class FrmLOT5
                 Dim dr As SQLiteDataReader
                 Dim msno As String
                 Dim sMsg As String, sMsg2 As String
-                Dim fuzai As New List(Of String)
+                Dim sujiList As New List(Of String)
 
                 ProgressBar1.Visible = True
                 ProgressBar1.Value = 0
@@ -595,7 +595,7 @@ Public Class FrmLOT5
                                     dr.Read()
                                     Dim dCount As Integer = dr("CNT")
                                     msno = dCount.ToString("000000") & Replace(suji, "%", "")
-                                    fuzai.Add(msno)
+                                    sujiList.Add(msno)
                                     ProgressBar1.Value += 1
                                 End If
                                 dr.Close()
@@ -603,7 +603,7 @@ Public Class FrmLOT5
                         Next
                     Next
                 Next
-                Dim ary() As String = fuzai.Distinct().ToList().ToArray()
+                Dim ary() As String = sujiList.Distinct().ToList().ToArray()
                 Array.Sort(ary)
                 ProgressBar1.Visible = False
 
@@ -663,10 +663,10 @@ Public Class FrmLOT5
             Dim bufIdx As Integer = 0
             For i = 0 To DataGridView1.Rows.Count - 1
                 ' Cells follow the query's column order: 0 抽選回数, 1 抽選日, 3 六曜, 4 to 8 本数字１ to ５, 9
-                ' ボーナス数字１, 10 パターン. So ymd receives 抽選回数 and weekName receives 抽選日.
-                Dim ymd As String = DataGridView1.Rows(i).Cells(0).Value
-                Dim weekName As String = DataGridView1.Rows(i).Cells(1).Value
-                Dim nb6 As String = DataGridView1.Rows(i).Cells(3).Value
+                ' ボーナス数字１, 10 パターン.
+                Dim kai As String = DataGridView1.Rows(i).Cells(0).Value
+                Dim ymd As String = DataGridView1.Rows(i).Cells(1).Value
+                Dim roku As String = DataGridView1.Rows(i).Cells(3).Value
                 Dim suji As String = ""
                 Dim Cnt2 As Integer = 0
                 For i2 = 4 To 8
@@ -680,7 +680,7 @@ Public Class FrmLOT5
                 If Cnt2 > 0 Then
                     ' The key starts with the six-digit match count, so Array.Sort puts the best
                     ' matches last. Five " (NN)" groups follow the count.
-                    buf(bufIdx) = Cnt2.ToString("000000") & suji & " [" & nb6 & "]" & weekName & " " & ymd
+                    buf(bufIdx) = Cnt2.ToString("000000") & suji & " [" & roku & "]" & ymd & " " & kai
                     bufIdx = bufIdx + 1
                 End If
             Next
@@ -729,23 +729,23 @@ Public Class FrmLOT5
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        Dim sucnt(4) As String
+        Dim numList(4) As String
         Try
             ' Copies the clicked row's five numbers onto the board; "07" converts to 7 to index
             ' lb. An error here leaves the board as far as it got and is only written to the
             ' console.
-            sucnt(0) = DataGridView1.CurrentRow.Cells(4).Value
-            sucnt(1) = DataGridView1.CurrentRow.Cells(5).Value
-            sucnt(2) = DataGridView1.CurrentRow.Cells(6).Value
-            sucnt(3) = DataGridView1.CurrentRow.Cells(7).Value
-            sucnt(4) = DataGridView1.CurrentRow.Cells(8).Value
+            numList(0) = DataGridView1.CurrentRow.Cells(4).Value
+            numList(1) = DataGridView1.CurrentRow.Cells(5).Value
+            numList(2) = DataGridView1.CurrentRow.Cells(6).Value
+            numList(3) = DataGridView1.CurrentRow.Cells(7).Value
+            numList(4) = DataGridView1.CurrentRow.Cells(8).Value
             For i = 1 To MAX_NUM
                 lb(i).BackColor = Color.White
                 lb(i).ForeColor = Color.Black
             Next
             For i = 0 To 4
                 Dim k As Integer
-                k = sucnt(i)
+                k = numList(i)
                 lb(k).BackColor = Color.Blue
                 lb(k).ForeColor = Color.White
             Next i
@@ -778,7 +778,7 @@ Public Class FrmLOT5
         End If
 
         Dim sBuf() As String
-        Dim infults As String
+        Dim pattern As String
         ReDim sBuf(MAX_NUM)
         For i = 1 To MAX_NUM
             sBuf(i) = "-"
@@ -803,11 +803,11 @@ Public Class FrmLOT5
                 sBuf(i) = ""
             End If
         Next
-        infults = ""
+        pattern = ""
         For i = 1 To MAX_NUM
-            infults &= sBuf(i)
+            pattern &= sBuf(i)
         Next
-        Label4.Text = Trim(infults)
+        Label4.Text = Trim(pattern)
 
 
     End Sub
@@ -830,7 +830,7 @@ Public Class FrmLOT5
         Dim iCount As Integer = 0
         Dim sBuf() As String
         Dim inNum As Integer
-        Dim infults As String
+        Dim pattern As String
 
         'All clear
         ReDim sBuf(MAX_NUM)
@@ -866,11 +866,11 @@ Public Class FrmLOT5
                 sBuf(i) = ""
             End If
         Next
-        infults = ""
+        pattern = ""
         For i = 1 To MAX_NUM
-            infults &= sBuf(i)
+            pattern &= sBuf(i)
         Next
-        Label4.Text = Trim(infults)
+        Label4.Text = Trim(pattern)
     End Sub
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click

@@ -803,10 +803,10 @@ Public Class FrmLot6
         ' AllowUserToAddRows is False, so Rows.Count includes no blank new row.
         For row As Integer = 0 To DataGridView1.Rows.Count - 1
             Dim kai As String = DataGridView1.Rows(row).Cells(0).Value
-            Dim dbl As String = DataGridView1.Rows(row).Cells(1).Value
+            Dim ymd As String = DataGridView1.Rows(row).Cells(1).Value
             ' Cells(3) is the 六曜 column.
-            Dim num6 As String = DataGridView1.Rows(row).Cells(3).Value
-            Dim numx As String = ""
+            Dim roku As String = DataGridView1.Rows(row).Cells(3).Value
+            Dim suji As String = ""
             Dim saveCnt As Integer = 0
             For i6 As Integer = 4 To 9
                 For j6 As Integer = 0 To x - 1
@@ -814,13 +814,13 @@ Public Class FrmLot6
                         saveCnt += 1
                     End If
                 Next
-                numx = numx & " (" & DataGridView1.Rows(row).Cells(i6).Value & ")"
+                suji = suji & " (" & DataGridView1.Rows(row).Cells(i6).Value & ")"
             Next
             If saveCnt > 0 Then
                 ' The entry is a 6-digit match count, then six " (nn)" groups (30 characters), "
                 ' [", 六曜, "]", the date, a space and the draw. The Mid calls below cut it at the
                 ' "]". After sorting, the highest counts come last.
-                tmpList(cnt) = (saveCnt.ToString("000000") & numx & " [" & num6 & "]") & dbl & " " & kai
+                tmpList(cnt) = saveCnt.ToString("000000") & suji & " [" & roku & "]" & ymd & " " & kai
                 cnt += 1
             End If
         Next
@@ -892,7 +892,7 @@ Public Class FrmLot6
                 For i As Integer = 0 To DataGridView1.Rows.Count - 1
                     With DataGridView1
                         Dim kai As String = .Rows(i).Cells(0).Value
-                        Dim kid As String = .Rows(i).Cells(1).Value
+                        Dim ymd As String = .Rows(i).Cells(1).Value
                         Dim no1 As String = .Rows(i).Cells(4).Value
                         Dim no2 As String = .Rows(i).Cells(5).Value
                         Dim no3 As String = .Rows(i).Cells(6).Value
@@ -903,11 +903,11 @@ Public Class FrmLot6
                         Dim lines As String = ""
                         kai = Replace(kai, "第", "")
                         kai = Replace(kai, "回", "")
-                        kid = Replace(kid, "年", "-")
-                        kid = Replace(kid, "月", "-")
-                        kid = Replace(kid, "日", "")
+                        ymd = Replace(ymd, "年", "-")
+                        ymd = Replace(ymd, "月", "-")
+                        ymd = Replace(ymd, "日", "")
                         lines &= kai
-                        lines &= vbTab & kid
+                        lines &= vbTab & ymd
                         lines &= vbTab & no1
                         lines &= vbTab & no2
                         lines &= vbTab & no3

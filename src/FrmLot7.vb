@@ -1050,9 +1050,9 @@ Public Class FrmLot7
                 Dim wkymd As String = DataGridView1.Rows(rowno).Cells(1).Value       ' 抽選日
 
                 ' A draw without a ROKU row has no 六曜, which reads as "".
-                Dim strNext As String = DataGridView1.Rows(rowno).Cells(3).Value.ToString     ' 六曜
+                Dim wkroku As String = DataGridView1.Rows(rowno).Cells(3).Value.ToString     ' 六曜
 
-                Dim strPrevious As String = ""
+                Dim wksuji As String = ""
                 Dim sum As Integer = 0
                 For no As Integer = 4 To 10
                     For num As Integer = 0 To cnt - 1
@@ -1061,13 +1061,13 @@ Public Class FrmLot7
                             sum += 1
                         End If
                     Next
-                    strPrevious &= " (" & DataGridView1.Rows(rowno).Cells(no).Value & ")"
+                    wksuji &= " (" & DataGridView1.Rows(rowno).Cells(no).Value & ")"
                 Next
                 If sum > 0 Then
                     ' Each entry starts with the match count padded to six digits, so the
                     ' ascending sort puts the best matches last. An entry looks like "000003 (01)
                     ' (05) … [六曜] date 第n回".
-                    Ary(AryCnt) = sum.ToString("000000") & strPrevious & " [" & strNext & "] " & wkymd & " " & wknum
+                    Ary(AryCnt) = sum.ToString("000000") & wksuji & " [" & wkroku & "] " & wkymd & " " & wknum
                     AryCnt += 1
                 End If
             Next
@@ -1097,10 +1097,10 @@ Public Class FrmLot7
                 Dim cntNum As Integer = Mid(Ary(AryNo), 1, 6)
                 ' The numbers and [六曜] run from character 7 to the "]", and the date follows
                 ' after "] ", so an empty 六曜 does not shift them.
-                Dim strNext As String = Mid(Ary(AryNo), 7, InStr(Ary(AryNo), "]") - 6)
+                Dim strSuji As String = Mid(Ary(AryNo), 7, InStr(Ary(AryNo), "]") - 6)
                 ' Splitting on "(" gives a leading blank at index 0 and "nn) " at 1 to 7, so
                 ' Left(…, 2) is the number.
-                Dim ArySuji As String() = Split(strNext, "(")
+                Dim ArySuji As String() = Split(strSuji, "(")
                 ' Rows matching all seven numbers are left out of the tally in cntAry.
                 If cntNum < 7 Then
                     For x As Integer = 1 To 7
@@ -1109,8 +1109,8 @@ Public Class FrmLot7
                     Next
                 End If
 
-                Dim strPrevious As String = Mid(Ary(AryNo), InStr(Ary(AryNo), "]") + 2)
-                buffer &= cntNum.ToString("00") & "個一致⇒" & strNext & " " & strPrevious & vbNewLine
+                Dim strDraw As String = Mid(Ary(AryNo), InStr(Ary(AryNo), "]") + 2)
+                buffer &= cntNum.ToString("00") & "個一致⇒" & strSuji & " " & strDraw & vbNewLine
             Next
             MsgBox(buffer)
 
@@ -1220,7 +1220,7 @@ Public Class FrmLot7
     '   　マスと同じ数値の位置を反転表示
     '       行順次
     '=================================
-    Private Sub DataGridView1_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         '
         ' 検索ポイント
         '
@@ -1413,7 +1413,7 @@ Public Class FrmLot7
             Dim pattern As String = DataGridView1.Rows(row).Cells("パターン").Value
 
             If pattern Like ptn Then
-                Dim time As String = DataGridView1.Rows(row).Cells("抽選回数").Value
+                Dim kai As String = DataGridView1.Rows(row).Cells("抽選回数").Value
                 Dim ymd As String = DataGridView1.Rows(row).Cells("抽選日").Value
                 Dim no1 As String = DataGridView1.Rows(row).Cells("本数字１").Value
                 Dim no2 As String = DataGridView1.Rows(row).Cells("本数字２").Value
@@ -1423,7 +1423,7 @@ Public Class FrmLot7
                 Dim no6 As String = DataGridView1.Rows(row).Cells("本数字６").Value
                 Dim no7 As String = DataGridView1.Rows(row).Cells("本数字７").Value
 
-                Dim text As String = time & " " & ymd & " : (" & no1 & ") (" & no2 & ") (" &
+                Dim text As String = kai & " " & ymd & " : (" & no1 & ") (" & no2 & ") (" &
                     no3 & ") (" & no4 & ") (" & no5 & ") (" & no6 & ") (" & no7 & ")" &
                     vbNewLine & pattern
 

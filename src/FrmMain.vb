@@ -170,7 +170,7 @@ Public Class FrmMain
                     ' 年月日の生成
                     Dim yymmdd As Date = "2000/01/01"
                     Dim last As Date = "2030/12/31"
-                    Dim eigo As String() = New String() {"日", "月", "火", "水", "木", "金", "土"}
+                    Dim youbi As String() = New String() {"日", "月", "火", "水", "木", "金", "土"}
                     ' 日次ループ
                     While yymmdd <= last
                         ' パラメータセット
@@ -178,7 +178,7 @@ Public Class FrmMain
                         SubDate.SMM = yymmdd.Month
                         SubDate.SDD = yymmdd.Day
                         SubDate.New2Old()
-                        Dim wek As String = eigo(yymmdd.DayOfWeek)
+                        Dim wek As String = youbi(yymmdd.DayOfWeek)
                         Dim rok As String = SubDate.ANS16
                         Dim day As String = SubDate.SYY.ToString("0000") & "-" & SubDate.SMM.ToString("00") & "-" & SubDate.SDD.ToString("00")
                         ' Insert

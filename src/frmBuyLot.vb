@@ -489,13 +489,13 @@ Public Class FrmBuyLot
         Dim YMD As String
         Dim MNx() As String = New String() {"本数字１", "本数字２", "本数字３", "本数字４", "本数字５", "本数字６", "本数字７"}
         Dim MNn() As String = New String() {"", "", "", "", "", "", ""}
-        For Each col As DataGridViewRow In DataGridView1.SelectedRows
-            KID = col.Cells("連番").Value
-            KBN = col.Cells("区分").Value
-            NUM = col.Cells("抽選回数").Value
-            YMD = col.Cells("購入日").Value
+        For Each row As DataGridViewRow In DataGridView1.SelectedRows
+            KID = row.Cells("連番").Value
+            KBN = row.Cells("区分").Value
+            NUM = row.Cells("抽選回数").Value
+            YMD = row.Cells("購入日").Value
             For i As Integer = 0 To 6
-                MNn(i) = col.Cells(MNx(i)).Value
+                MNn(i) = row.Cells(MNx(i)).Value
             Next
             Exit For
         Next
