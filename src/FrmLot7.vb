@@ -408,8 +408,8 @@ Public Class FrmLot7
         '
         Dim select1 As Integer = Microsoft.VisualBasic.Left(ComboBox1.SelectedItem.ToString, 1)
         Dim cnt As Integer
-        ' The leading digit of the chosen item text picks the window, so the items added at 573 to
-        ' 578 must keep their "n:" prefixes in this order.
+        ' The leading digit of the chosen item text picks the window, so the items added in
+        ' FrmLot7_Load must keep their "n:" prefixes in this order.
         Select Case select1
             Case 0
                 cnt = 999999
@@ -700,7 +700,7 @@ Public Class FrmLot7
                     Dim csuji As String
                     cnt2 = Microsoft.VisualBasic.Left(ArySuji(i), 6)
                     ' Right(…, 8) cuts out the "(nn)(nn)" tail and Left(…, 6) the count; both
-                    ' depend on the layout built at 974.
+                    ' depend on the layout of the entries built above.
                     csuji = Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Right(ArySuji(i), 8), ")(", ")　(",
                         Start:=1, Count:=-1, Compare:=Microsoft.VisualBasic.CompareMethod.Binary)
                     text &= cnt2.ToString.PadLeft(4) & "回　⇒　" & csuji & vbCrLf
@@ -747,8 +747,9 @@ Public Class FrmLot7
         ' ３つ数字を未選択にする
         '
         If (ComboBox2.SelectedIndex = ComboBox3.SelectedIndex) And ComboBox2.SelectedIndex <> 0 Then
-            ' If both boxes held the same number, every triple would be skipped at 1133 and
-            ' nothing would be left to show. So the third box falls back to all numbers.
+            ' If both boxes held the same number, every triple would be skipped as holding a
+            ' number twice, and nothing would be left to show. So the third box falls back to all
+            ' numbers.
             ComboBox3.SelectedIndex = 0
         End If
 
