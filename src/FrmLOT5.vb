@@ -7,10 +7,9 @@ Public Class FrmLOT5
     Public sql As String
 
     ''' <summary>
-    ''' Labels are indexed by their number, 1..MAX_NUM; index 0 and the slots above MAX_NUM stay
-    ''' empty.
+    ''' Labels are indexed by their number, 1..MAX_NUM; index 0 stays empty.
     ''' </summary>
-    Public lb(MAX_NUM + 12) As Label
+    Public lb(MAX_NUM) As Label
 
     Const MAX_NUM = 31
     Const NUM_CNT = 5
@@ -228,14 +227,14 @@ Public Class FrmLOT5
             End If
         Next i
         ' Recolors the whole selection: red above five, green at exactly five, blue below.
-        If iCnt > 5 Then
+        If iCnt > NUM_CNT Then
             For i = 1 To MAX_NUM
                 If lb(i).BackColor <> Color.White Then
                     lb(i).BackColor = Color.Red
                     lb(i).ForeColor = Color.White
                 End If
             Next i
-        ElseIf iCnt = 5 Then
+        ElseIf iCnt = NUM_CNT Then
             For i = 1 To MAX_NUM
                 If lb(i).BackColor <> Color.White Then
                     lb(i).BackColor = Color.Green
@@ -707,8 +706,8 @@ Public Class FrmLOT5
                 Dim a() As String = Split(m, "(")
                 ' Numbers from draws matching fewer than five are tallied into sucnt, indexed by
                 ' the number itself.
-                If ib < 5 Then
-                    For i2 = 1 To 5
+                If ib < NUM_CNT Then
+                    For i2 = 1 To NUM_CNT
                         Dim k As Integer = Strings.Left(a(i2), 2)
                         sucnt(k) += 1
                     Next

@@ -5,10 +5,10 @@
 Public Class FrmLot6
     Public con As SQLite.SQLiteConnection
     Public sql As String
-    Public lb(43) As Label
+    Public lb(MAX_NUM) As Label
     ''' <summary>
-    ''' Button1_Click writes 43 as a literal in its SQL, and lb is declared with 43, so changing
-    ''' this constant means changing those too.
+    ''' Button1_Click writes 43 as a literal in its SQL, so changing this constant means changing
+    ''' that too.
     ''' </summary>
     Const MAX_NUM = 43
     Const NUM_CNT = 6
@@ -846,8 +846,8 @@ Public Class FrmLot6
             Dim w As String = Mid(tmpList(i), 7, InStr(tmpList(i), "]") - 6)
             Dim v As String() = Split(w, "(")
             '
-            If z < 6 Then
-                For j As Integer = 1 To 6
+            If z < NUM_CNT Then
+                For j As Integer = 1 To NUM_CNT
                     Dim bNo As Integer = Microsoft.VisualBasic.Left(v(j), 2)
                     pCnt(bNo) += 1
                 Next

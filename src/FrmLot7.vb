@@ -333,7 +333,7 @@ Public Class FrmLot7
         '
         ' 選択上限は７
         '
-        If select_cnt > 7 Then
+        If select_cnt > NUM_CNT Then
             ' More than seven picks is not refused; the picks just turn red, while exactly seven
             ' turn green.
             For i = 1 To MAX_NUM
@@ -342,7 +342,7 @@ Public Class FrmLot7
                     Me.lb(i).ForeColor = Color.White
                 End If
             Next
-        ElseIf select_cnt = 7 Then
+        ElseIf select_cnt = NUM_CNT Then
             For i = 1 To MAX_NUM
                 If Me.lb(i).BackColor <> Color.White Then
                     Me.lb(i).BackColor = Color.Green
@@ -979,12 +979,12 @@ Public Class FrmLot7
         '
         ' 予想番号の設定
         '
-        While rc < 7
-            ' Next(38) returns 0 to 37, and 0 is dropped so rr can index a label. Cyan marks
+        While rc < NUM_CNT
+            ' Next(MAX_NUM + 1) returns 0 to 37, and 0 is dropped so rr can index a label. Cyan marks
             ' numbers already picked in this run. All labels were reset to white above, so the
             ' loop ends with seven different numbers.
-            rr = r.Next(38)
-            If rr > 0 And rr < 38 Then
+            rr = r.Next(MAX_NUM + 1)
+            If rr > 0 And rr < MAX_NUM + 1 Then
                 If Me.lb(rr).BackColor <> Color.Cyan Then
                     listitem(rr) = "O"
                     Me.lb(rr).BackColor = Color.Cyan
@@ -1006,7 +1006,7 @@ Public Class FrmLot7
             listitem(i) = ""
         Next
         Dim str As String = ""
-        For i = 1 To 37
+        For i = 1 To MAX_NUM
             str &= listitem(i)
         Next
         Label4.Text = Trim(str)
@@ -1088,7 +1088,7 @@ Public Class FrmLot7
             Next
             buffer &= "　●" & vbNewLine & vbNewLine
 
-            Dim cntAry(37) As Integer
+            Dim cntAry(MAX_NUM) As Integer
             For i = 1 To MAX_NUM
                 cntAry(i) = 0
             Next
@@ -1103,8 +1103,8 @@ Public Class FrmLot7
                 ' Left(…, 2) is the number.
                 Dim ArySuji As String() = Split(strSuji, "(")
                 ' Rows matching all seven numbers are left out of the tally in cntAry.
-                If cntNum < 7 Then
-                    For x As Integer = 1 To 7
+                If cntNum < NUM_CNT Then
+                    For x As Integer = 1 To NUM_CNT
                         Dim no As Integer = Microsoft.VisualBasic.Left(ArySuji(x), 2)
                         cntAry(no) += 1
                     Next
@@ -1315,7 +1315,7 @@ Public Class FrmLot7
             listitem(i) = ""
         Next
         Dim str2 As String = ""
-        For i = 1 To 37
+        For i = 1 To MAX_NUM
             str2 &= listitem(i)
         Next
         Label4.Text = Trim(str2)
