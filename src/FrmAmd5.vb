@@ -83,7 +83,6 @@ Public Class FrmAmd5
         Dim cnt As Integer
         ' Next(1, 32) yields 1 to 31.
         Dim rsd As New Random()
-        rsd.Next(1, 32)
 
         For cnt = 1 To 120
             For k As Integer = 1 To 2
@@ -93,24 +92,11 @@ Public Class FrmAmd5
     End Sub
 
     Private Sub Drawline()
-        Dim cnt As Integer = FrmLot6.DataGridView1.Rows.Count
-
         Dim iScreenBitmap As New Bitmap(PictureBox1.Width, PictureBox1.Height)  '描く線の大きさを設定。
         Dim iGraphics As Graphics = Graphics.FromImage(iScreenBitmap) 'グラフィックオブジェクトをビットマップから
-        Dim myPen1 As New Pen(System.Drawing.Color.Black, 3)
-        Dim myPen2 As New Pen(System.Drawing.Color.Red, 3)
-        Dim myPen3 As New Pen(System.Drawing.Color.Blue, 3)
-        Dim myPen4 As New Pen(System.Drawing.Color.Green, 3)
-        Dim myPen5 As New Pen(System.Drawing.Color.Cyan, 3)
-        Dim myPen6 As New Pen(System.Drawing.Color.Yellow, 3)
-        Dim myPen7 As New Pen(System.Drawing.Color.Orange, 3)
-        Dim myPoints(66) As System.Drawing.Point
 
         'base line
         Dim lpx As Integer = 30
-
-        ''number
-        Dim myFont As New Font("MS UI Gothic", 8)
 
         'Base line
         For i As Integer = 1 To 31
@@ -129,10 +115,6 @@ Public Class FrmAmd5
         Next
 
         iGraphics.Dispose()
-        For Each p As Pen In {myPen1, myPen2, myPen3, myPen4, myPen5, myPen6, myPen7}
-            p.Dispose()
-        Next
-        myFont.Dispose()
         '４：かき終わったオブジェクトをピクチャボックスに反映させる。
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = iScreenBitmap 'PictureBox1にiScreenBitmapを適用

@@ -74,31 +74,14 @@ Public Class FrmAmd6
     End Sub
 
     Private Sub Drawline()
-        Dim recCount As Integer = FrmLot6.DataGridView1.Rows.Count
-
         '作成するBitmapのサイズを指定する
         Dim canvas As New Bitmap(PictureBox1.Width, PictureBox1.Height)
         'ImageオブジェクトのGraphicsオブジェクトを作成する
         Dim g As Graphics = Graphics.FromImage(canvas)
 
-        'ペンを作成する
-        Dim p1 As Pen = New Pen(Color.Black, 3)
-        Dim p2 As Pen = New Pen(Color.Red, 3)
-        Dim p3 As Pen = New Pen(Color.Blue, 3)
-        Dim p4 As Pen = New Pen(Color.Green, 3)
-        Dim p5 As Pen = New Pen(Color.Cyan, 3)
-        Dim p6 As Pen = New Pen(Color.Yellow, 3)
-        Dim p7 As Pen = New Pen(Color.Orange, 3)
-
-        Dim points(66) As Point
-
         Dim ms As Integer = 30 ' 全ラインで黒ラインの表示区間
         Dim ys As Integer = 0 ' y 軸スタート位置
         Dim ye As Integer = 620 ' y 軸終了位置
-        Dim mx As Integer = 15 ' マーカーのｘ座標
-
-        Dim font As New Font("MS UI Gothic", 8)
-        Dim Mtx As Double
 
         '縦線の表示
         Dim i As Integer = 1
@@ -117,10 +100,6 @@ Public Class FrmAmd6
             Next
         Next
         g.Dispose()
-        For Each p As Pen In {p1, p2, p3, p4, p5, p6, p7}
-            p.Dispose()
-        Next
-        font.Dispose()
         'PictureBox1に表示する
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = canvas
@@ -192,7 +171,6 @@ Public Class FrmAmd6
     End Sub
     Public Sub MakeRandom()
         Dim r As New Random()
-        Dim n As Integer = r.Next(1, 44)
 
         For j As Integer = 1 To 120
             For i As Integer = 1 To 2

@@ -86,22 +86,10 @@ Public Class FrmAmd7
     End Sub
 
     Private Sub Drawline()
-        Dim cnt As Integer = FrmLot6.DataGridView1.Rows.Count
         Dim myBmp As Bitmap
         Dim myGraphics As Graphics
 
-        Dim myPen1 As New Pen(Color.Black, 3)
-        Dim myPen2 As New Pen(Color.Red, 3)
-        Dim myPen3 As New Pen(Color.Blue, 3)
-        Dim myPen4 As New Pen(Color.Green, 3)
-        Dim myPen5 As New Pen(Color.Cyan, 3)
-        Dim myPen6 As New Pen(Color.Yellow, 3)
-        Dim myPen7 As New Pen(Color.Orange, 3)
-
-        Dim myPointArray(66) As Point
         Dim gx As Integer = 30
-
-        Dim myFont As New Font("MS UI Gothic", 8)
 
         Dim ix, iy As Integer
 
@@ -135,10 +123,6 @@ Public Class FrmAmd7
         Next
 
         myGraphics.Dispose()
-        For Each p As Pen In {myPen1, myPen2, myPen3, myPen4, myPen5, myPen6, myPen7}
-            p.Dispose()
-        Next
-        myFont.Dispose()
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = myBmp
     End Sub
@@ -147,7 +131,6 @@ Public Class FrmAmd7
 
         Dim ix, iy As Integer
         Dim rnd As New Random()
-        Dim fx As Integer = rnd.Next(1, 38)
 
         'rn(120 * 2)　設定
         For ix = 1 To 120
