@@ -124,7 +124,6 @@ Public Class FrmAI6
 
     Private Sub Drawline()
         Dim dgv As DataGridView = FrmLot6.DataGridView1
-        Dim N As Integer = dgv.Rows.Count
         Dim bmp As New Bitmap(PictureBox1.Width, PictureBox1.Height)
         Dim g As Graphics = Graphics.FromImage(bmp)
         Dim y As Integer

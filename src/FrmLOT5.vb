@@ -465,7 +465,7 @@ Public Class FrmLOT5
                         End If
                     Next
                 Next
-                Dim ary() As String = sujiList.Distinct().ToList().ToArray()
+                Dim ary() As String = sujiList.Distinct().ToArray()
                 Array.Sort(ary)
 
                 sMsg = "☆" & ComboBox1.SelectedItem.ToString & "☆"
@@ -602,7 +602,7 @@ Public Class FrmLOT5
                         Next
                     Next
                 Next
-                Dim ary() As String = sujiList.Distinct().ToList().ToArray()
+                Dim ary() As String = sujiList.Distinct().ToArray()
                 Array.Sort(ary)
                 ProgressBar1.Visible = False
 

@@ -504,7 +504,7 @@ Public Class FrmLot6
                     Next
                 Next
                 ' 数字の昇順にソート
-                Dim nn() As String = wkList.Distinct.ToList.ToArray
+                Dim nn() As String = wkList.Distinct.ToArray
                 Array.Sort(nn)
                 Dim outStr1 As String
                 outStr1 = "☆" & ComboBox1.SelectedItem.ToString & "☆"
@@ -642,7 +642,7 @@ Public Class FrmLot6
                     Next
                 Next
                 ' 数字の昇順にソート
-                Dim nn() As String = wkList.Distinct.ToList.ToArray
+                Dim nn() As String = wkList.Distinct.ToArray
                 Array.Sort(nn)
                 ProgressBar1.Visible = False
                 Dim outStr1 As String
@@ -769,10 +769,8 @@ Public Class FrmLot6
     '   登録ボタンをクリックした時の処理
     '-----------------------------------------------------------------------
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim ret As New System.Windows.Forms.DialogResult
-        ret = FrmReg6.ShowDialog(Me)
         ' The grid is reloaded only when FrmReg6 returns OK.
-        If ret = Windows.Forms.DialogResult.OK Then
+        If FrmReg6.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ShowNumberLOT6()
         End If
     End Sub

@@ -449,7 +449,6 @@ Public Class FrmLot7
 
                 Dim rfd As System.Data.SQLite.SQLiteDataReader
                 Dim i As Integer
-                Dim j As Integer
                 Dim k As String
 
                 Dim text As String = "☆" & ComboBox1.SelectedItem.ToString() & "☆" & vbNewLine & vbNewLine
@@ -481,9 +480,7 @@ Public Class FrmLot7
                 cm.CommandText = sql
                 rfd = cm.ExecuteReader()
                 If rfd.HasRows Then
-                    j = 0
                     While rfd.Read()
-                        j += 1
                         k = rfd("NOX")
                         i = rfd("CNT")
 
@@ -521,9 +518,7 @@ Public Class FrmLot7
                 cm.CommandText = sql
                 rfd = cm.ExecuteReader()
                 If rfd.HasRows Then
-                    j = 0
                     While rfd.Read()
-                        j += 1
                         k = rfd("NOX")
                         i = rfd("CNT")
 
@@ -1044,7 +1039,7 @@ Public Class FrmLot7
             Dim rowcnt As Integer = DataGridView1.Rows.Count
             ' One slot per grid row is enough, since each row adds at most one entry; the array is
             ' cut down to the used part after the loop.
-            Dim Ary(rowcnt + 1 - 1) As String
+            Dim Ary(rowcnt) As String
             Dim AryCnt As Integer = 0
             For rowno As Integer = 0 To rowcnt - 1
                 Dim wknum As String = DataGridView1.Rows(rowno).Cells(0).Value       ' 番号

@@ -570,11 +570,9 @@ Public Class FrmBuyLot
         ' -1 shows as 未確認 until Button2 recomputes the result.
         Dim HIT As String = "-1"
 
-        Dim cmd As New SQLiteCommand
-
         ' Its own connection: ShowBuyLOT below opens and closes the field con.
         Dim con As SQLiteConnection = CreateDatabase("Lottery.db")
-        cmd = con.CreateCommand
+        Dim cmd As SQLiteCommand = con.CreateCommand
         Try
             OpenDatabase(con)
             ' All the CLng conversions run before the DELETE. Empty or non-numeric input therefore
@@ -648,10 +646,9 @@ Public Class FrmBuyLot
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click  ' 削除
         Dim KID As String = TextBox1.Text
-        Dim cmd As New SQLiteCommand
         ' Its own connection: ShowBuyLOT below opens and closes the field con.
         Dim con As SQLiteConnection = CreateDatabase("Lottery.db")
-        cmd = con.CreateCommand
+        Dim cmd As SQLiteCommand = con.CreateCommand
         Try
             OpenDatabase(con)
             ' With no KID, nothing is deleted, but the list is still reloaded and rescored.
