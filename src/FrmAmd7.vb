@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Public Class FrmAmd7
 
     Public lz(37) As Label  'z行　:購入番号

@@ -1,5 +1,4 @@
 Imports System.Data.SQLite
-Imports System.IO
 Imports System.Text
 
 Public Class FrmLOT5

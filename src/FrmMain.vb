@@ -1,5 +1,4 @@
 Imports Microsoft.Win32
-Imports System.Data
 Imports System.Data.SQLite
 
 Public Class FrmMain

@@ -1,5 +1,4 @@
 Imports System.Data.SQLite
-Imports System.IO.Path
 
 Module SubSQLite
 
