@@ -1,5 +1,5 @@
 ''' <summary>
-''' Purchase management (JOBS.md 20 to 22), opened from the menu.
+''' Purchase management, opened from the menu.
 ''' </summary>
 Public Class BuyTests
     Private Const KID_FROM As Integer = 9000

@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' One of the three game windows, whose code is separate: each game job is tested in each.
+''' One of the three game windows, whose code is separate, so each window test runs in all three.
 ''' </summary>
 Friend Class Game
     Public Name, Table As String

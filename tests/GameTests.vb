@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' The jobs of each game window (JOBS.md 5 to 19), run in LOT7, LOT6 and MINI.
+''' What each game window does, run in LOT7, LOT6 and MINI.
 ''' </summary>
 Public Class GameTests
     Private Shared ReadOnly SJIS As Text.Encoding = Text.Encoding.GetEncoding("shift_jis")

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The menu's jobs (JOBS.md 1 to 4): start, trial limit, licence registration, windows.
+''' The menu: start, trial limit, licence registration, windows.
 ''' </summary>
 Public Class MenuTests
     <Fact>
