@@ -696,23 +696,23 @@ Public Class FrmLOT5
             For i = 1 To MAX_NUM
                 sucnt(i) = 0
             Next
-            Dim ib As Integer
+            Dim cntNum As Integer
             ' Reads up to ten best matches from the end. Mid(…,1,6) is the count. From position 7
             ' to the "]" come the five numbers and [六曜]; the text after it is shown after them.
             For i = buf.Count - 1 To Math.Max(buf.Count - 10, 0) Step -1
-                ib = Mid(buf(i), 1, 6)
-                Dim m As String = Mid(buf(i), 7, InStr(buf(i), "]") - 6)
-                Dim a() As String = Split(m, "(")
+                cntNum = Mid(buf(i), 1, 6)
+                Dim strSuji As String = Mid(buf(i), 7, InStr(buf(i), "]") - 6)
+                Dim ArySuji() As String = Split(strSuji, "(")
                 ' Numbers from draws matching fewer than five are tallied into sucnt, indexed by
                 ' the number itself.
-                If ib < NUM_CNT Then
+                If cntNum < NUM_CNT Then
                     For i2 = 1 To NUM_CNT
-                        Dim k As Integer = Strings.Left(a(i2), 2)
+                        Dim k As Integer = Strings.Left(ArySuji(i2), 2)
                         sucnt(k) += 1
                     Next
                 End If
-                Dim w As String = Mid(buf(i), InStr(buf(i), "]") + 1)
-                msn = msn & ib.ToString("00") & "個一致⇒" & m & " " & w & vbCrLf
+                Dim strDraw As String = Mid(buf(i), InStr(buf(i), "]") + 1)
+                msn = msn & cntNum.ToString("00") & "個一致⇒" & strSuji & " " & strDraw & vbCrLf
             Next
             MsgBox(msn)
             msn = ""

@@ -468,7 +468,7 @@ Public Class FrmLot6
                         ' number. The pair is sorted because LIKE '%(a)%(b)%' needs (a) before (b)
                         ' in SUJI. With zero padding, string order equals numeric order. The count
                         ' is right only while NO1 to NO6 are stored in ascending order.
-                        Dim pid As String = "%(FNO)%(TNO)%"
+                        Dim ptn As String = "%(FNO)%(TNO)%"
                         Dim x1 As String = "(" & Microsoft.VisualBasic.Right("0" & i.ToString, 2) & ")"
                         Dim x2 As String = "(" & Microsoft.VisualBasic.Right("0" & j.ToString, 2) & ")"
                         If i <> j Then
@@ -476,8 +476,8 @@ Public Class FrmLot6
                             Array.Sort(sort)
                             x1 = sort(0)
                             x2 = sort(1)
-                            pid = Replace(pid, "(FNO)", x1)
-                            pid = Replace(pid, "(TNO)", x2)
+                            ptn = Replace(ptn, "(FNO)", x1)
+                            ptn = Replace(ptn, "(TNO)", x2)
                             sql = "WITH A AS ("
                             sql &= "SELECT '(' || SUBSTR('0' || NO1, - 2, 2) || ')' "
                             sql &= "    || '(' || SUBSTR('0' || NO2, - 2, 2) || ')' "
@@ -486,7 +486,7 @@ Public Class FrmLot6
                             sql &= "    || '(' || SUBSTR('0' || NO5, - 2, 2) || ')' "
                             sql &= "    || '(' || SUBSTR('0' || NO6, - 2, 2) || ')' AS SUJI"
                             sql &= " FROM LOT6 ORDER BY NUM DESC LIMIT " & CNT.ToString & ")"
-                            sql &= "select count(*) as cnt from a where suji like '" & pid & "'"
+                            sql &= "select count(*) as cnt from a where suji like '" & ptn & "'"
                             cmd.CommandText = sql
                             ' Runs one query per ordered pair. With 未選択 that is 43 x 42 = 1806
                             ' queries for 903 distinct pairs, and with a number chosen it is 42.
@@ -496,7 +496,7 @@ Public Class FrmLot6
                                 pCnt = dr("CNT")
                                 ' The key is a 6-digit zero-padded count followed by the pair,
                                 ' e.g. 000012(05)(17), so a string sort orders by count first.
-                                pStr = pCnt.ToString("000000") & Replace(pid, "%", "") ' 行数＋数字の順
+                                pStr = pCnt.ToString("000000") & Replace(ptn, "%", "") ' 行数＋数字の順
                                 wkList.Add(pStr)
                             End If
                             dr.Close()
@@ -605,7 +605,7 @@ Public Class FrmLot6
                 For i As Integer = fromNo1 To toNo1
                     For j As Integer = fromNo2 To toNo2
                         For k As Integer = 1 To MAX_NUM
-                            Dim pid As String = "%(FNO)%(TNO)%(XNO)%"
+                            Dim ptn As String = "%(FNO)%(TNO)%(XNO)%"
                             Dim x1 As String = "(" & Microsoft.VisualBasic.Right("0" & i.ToString, 2) & ")"
                             Dim x2 As String = "(" & Microsoft.VisualBasic.Right("0" & j.ToString, 2) & ")"
                             Dim x3 As String = "(" & Microsoft.VisualBasic.Right("0" & k.ToString, 2) & ")"
@@ -615,9 +615,9 @@ Public Class FrmLot6
                                 x1 = sort(0)
                                 x2 = sort(1)
                                 x3 = sort(2)
-                                pid = Replace(pid, "(FNO)", x1)
-                                pid = Replace(pid, "(TNO)", x2)
-                                pid = Replace(pid, "(XNO)", x3)
+                                ptn = Replace(ptn, "(FNO)", x1)
+                                ptn = Replace(ptn, "(TNO)", x2)
+                                ptn = Replace(ptn, "(XNO)", x3)
                                 sql = "WITH A AS ("
                                 sql &= "SELECT '(' || SUBSTR('0' || NO1, - 2, 2) || ')' "
                                 sql &= "    || '(' || SUBSTR('0' || NO2, - 2, 2) || ')' "
@@ -626,13 +626,13 @@ Public Class FrmLot6
                                 sql &= "    || '(' || SUBSTR('0' || NO5, - 2, 2) || ')' "
                                 sql &= "    || '(' || SUBSTR('0' || NO6, - 2, 2) || ')' AS SUJI"
                                 sql &= " FROM LOT6 ORDER BY NUM DESC LIMIT " & CNT.ToString & ")"
-                                sql &= "select count(*) as cnt from a where suji like '" & pid & "'"
+                                sql &= "select count(*) as cnt from a where suji like '" & ptn & "'"
                                 cmd.CommandText = sql
                                 dr = cmd.ExecuteReader
                                 If dr.HasRows Then
                                     dr.Read()
                                     pCnt = dr("CNT")
-                                    pStr = pCnt.ToString("000000") & Replace(pid, "%", "")
+                                    pStr = pCnt.ToString("000000") & Replace(ptn, "%", "")
                                     wkList.Add(pStr)
                                     ProgressBar1.Value += 1
                                 End If
@@ -837,21 +837,21 @@ Public Class FrmLot6
         Next
         ' Reads up to ten highest-count entries from the end of the sorted list.
         For i As Integer = cnt - 1 To Math.Max(cnt - 10, 0) Step -1
-            Dim z As Integer = Mid(tmpList(i), 1, 6)
+            Dim cntNum As Integer = Mid(tmpList(i), 1, 6)
             ' Characters 7 to the "]" cover the 30-character number block and [六曜], which is
-            ' "[-]" for a draw without a ROKU row. Splitting on "(" leaves v(1) to v(6), each
-            ' starting with a two-digit number.
-            Dim w As String = Mid(tmpList(i), 7, InStr(tmpList(i), "]") - 6)
-            Dim v As String() = Split(w, "(")
+            ' "[-]" for a draw without a ROKU row. Splitting on "(" leaves ArySuji(1) to
+            ' ArySuji(6), each starting with a two-digit number.
+            Dim strSuji As String = Mid(tmpList(i), 7, InStr(tmpList(i), "]") - 6)
+            Dim ArySuji As String() = Split(strSuji, "(")
             '
-            If z < NUM_CNT Then
+            If cntNum < NUM_CNT Then
                 For j As Integer = 1 To NUM_CNT
-                    Dim bNo As Integer = Microsoft.VisualBasic.Left(v(j), 2)
+                    Dim bNo As Integer = Microsoft.VisualBasic.Left(ArySuji(j), 2)
                     pCnt(bNo) += 1
                 Next
             End If
-            Dim q As String = Mid(tmpList(i), InStr(tmpList(i), "]") + 1)
-            outStr1 &= z.ToString("00") & "個一致⇒" & w & " " & q & vbCrLf
+            Dim strDraw As String = Mid(tmpList(i), InStr(tmpList(i), "]") + 1)
+            outStr1 &= cntNum.ToString("00") & "個一致⇒" & strSuji & " " & strDraw & vbCrLf
         Next
         MsgBox(outStr1)
         outStr1 = ""
@@ -929,24 +929,24 @@ Public Class FrmLot6
     '-----------------------------------------------------------------------
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object,
             ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
-        Dim bl(5) As String
+        Dim numList(5) As String
         Try
             ' Copies the current row's six 本数字 into the number labels. If this fails (no current
             ' row or non-numeric text), the error is only logged and the rest of the handler still
             ' runs.
-            bl(0) = DataGridView1.CurrentRow.Cells(4).Value
-            bl(1) = DataGridView1.CurrentRow.Cells(5).Value
-            bl(2) = DataGridView1.CurrentRow.Cells(6).Value
-            bl(3) = DataGridView1.CurrentRow.Cells(7).Value
-            bl(4) = DataGridView1.CurrentRow.Cells(8).Value
-            bl(5) = DataGridView1.CurrentRow.Cells(9).Value
+            numList(0) = DataGridView1.CurrentRow.Cells(4).Value
+            numList(1) = DataGridView1.CurrentRow.Cells(5).Value
+            numList(2) = DataGridView1.CurrentRow.Cells(6).Value
+            numList(3) = DataGridView1.CurrentRow.Cells(7).Value
+            numList(4) = DataGridView1.CurrentRow.Cells(8).Value
+            numList(5) = DataGridView1.CurrentRow.Cells(9).Value
             For i As Integer = 1 To MAX_NUM
                 lb(i).BackColor = Color.White
                 lb(i).ForeColor = Color.Black
             Next
             For j As Integer = 0 To 5
                 ' Implicit conversion, e.g. "07" -> 7, which is used as the label index.
-                Dim num As Integer = bl(j)
+                Dim num As Integer = numList(j)
                 lb(num).BackColor = Color.Blue
                 lb(num).ForeColor = Color.White
             Next
@@ -1023,12 +1023,12 @@ Public Class FrmLot6
     Private Sub Label4_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.DoubleClick
         ' Like with * on both sides finds the pattern anywhere in the パターン text, and O and - are
         ' literal characters in Like. An empty Label4 gives "**", which matches every row.
-        Dim x As String = "*" & Label4.Text & "*"
+        Dim ptn As String = "*" & Label4.Text & "*"
         For i As Integer = 0 To DataGridView1.Rows.Count - 1
             ' Cells are read by the aliases set in ShowNumberLOT6, so renaming an alias breaks
             ' this.
-            Dim ys As String = DataGridView1.Rows(i).Cells("パターン").Value
-            If ys Like x Then
+            Dim pattern As String = DataGridView1.Rows(i).Cells("パターン").Value
+            If pattern Like ptn Then
                 Dim KNo As String = DataGridView1.Rows(i).Cells("抽選回数").Value
                 Dim KDt As String = DataGridView1.Rows(i).Cells("抽選日").Value
                 Dim KN1 As String = DataGridView1.Rows(i).Cells("本数字１").Value
@@ -1039,7 +1039,7 @@ Public Class FrmLot6
                 Dim KN6 As String = DataGridView1.Rows(i).Cells("本数字６").Value
                 ' Retry moves on to the next match, and Cancel stops the search.
                 If MessageBox.Show(KNo & " " & KDt & " : (" & KN1 & ") (" & KN2 & ") (" & KN3 & ") (" &
-                KN4 & ") (" & KN5 & ") (" & KN6 & ")" & vbCrLf & ys, "Info",
+                KN4 & ") (" & KN5 & ") (" & KN6 & ")" & vbCrLf & pattern, "Info",
                 MessageBoxButtons.RetryCancel, MessageBoxIcon.Question) = DialogResult.Cancel Then
                     Exit For
                 End If
