@@ -1,5 +1,5 @@
 ''' <summary>
-''' The job FrmAI6 does for LOT6, on FrmLot7's grid: one predicted number per position and the
+''' What FrmAI6 does for LOT6, on FrmLot7's grid: one predicted number per position and the
 ''' graph of the last 66 draws. FrmAI5 runs the same code on FrmLOT5's grid.
 ''' </summary>
 Public Class FrmAI7

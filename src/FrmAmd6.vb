@@ -92,7 +92,7 @@ Public Class FrmAmd6
         For i = 1 To 120
             For j As Integer = 1 To 43
                 If rn(i, 1) = j Then
-                    ' Rung j is drawn at y = 5 * j, so row 120 lands at 600, inside ye = 620.
+                    ' Rung i is drawn at y = 5 * i, so row 120 lands at 600, inside ye = 620.
                     g.DrawLine(Pens.Red, j * ms, i * 5, rn(i, 2) * ms, i * 5)
                 ElseIf rn(i, 2) = j Then
                     g.DrawLine(Pens.Red, j * ms, i * 5, rn(i, 1) * ms, i * 5)
