@@ -171,10 +171,10 @@ Public Class FrmBuyLot
                 NXT_LOT5 = CInt(sdr("KAI")) + 1
                 Exit Do
             Loop
-            sdr.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         Finally
+            If sdr IsNot Nothing Then sdr.Close()
             CloseDatabase(con)
         End Try
         Return NXT_LOT5
@@ -192,10 +192,10 @@ Public Class FrmBuyLot
                 NXT_LOT6 = CInt(sdr("KAI")) + 1
                 Exit Do
             Loop
-            sdr.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         Finally
+            If sdr IsNot Nothing Then sdr.Close()
             CloseDatabase(con)
         End Try
         Return NXT_LOT6
@@ -213,10 +213,10 @@ Public Class FrmBuyLot
                 NXT_LOT7 = CInt(sdr("KAI")) + 1
                 Exit Do
             Loop
-            sdr.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         Finally
+            If sdr IsNot Nothing Then sdr.Close()
             CloseDatabase(con)
         End Try
         Return NXT_LOT7

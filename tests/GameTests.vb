@@ -408,4 +408,26 @@ Public Class GameTests
                     End Sub)
             End Sub))
     End Sub
+
+    ''' <summary>購入 from a game with no draws: 抽選回数 0, and 更新 still stores the ticket.</summary>
+    <Fact>
+    Public Sub BuyFromAGameWithNoDrawsStillStoresATicket()
+        Dim g = Game.Of("LOT7")
+        Run(Sub() g.Open(
+            Sub(w)
+                g.Fresh()
+                Modal(Forms.FrmBuyLot, Sub() Game.Click(w, "Button9"),
+                    Sub()
+                        Dim buy = Forms.FrmBuyLot
+                        Assert.Equal("0", buy.TextBox60.Text)
+                        buy.TextBox60.Text = "5"
+                        For n = 1 To 7
+                            Raise(Ctl(Of Label)(buy, "Lb" & n), "Click")
+                        Next
+                        buy.Button3.PerformClick()
+                    End Sub)
+            End Sub))
+        Assert.Equal({"1"}, Query("SELECT COUNT(*) FROM MYNO WHERE KBN = 7 AND NUM = 5 AND NO7 = 7"))
+        Query("DELETE FROM MYNO WHERE KBN = 7 AND NUM = 5")
+    End Sub
 End Class
